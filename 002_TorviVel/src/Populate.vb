@@ -141,7 +141,7 @@ Public Class Populate
             app.ApplicantAddress = v_applicant_address
             ' The True argument also writes a copy of the whole incoming document to
             ' ErrorFileLocation before the lookup.
-            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||ApplicantAddress", True)
+            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||ApplicantAddress", True)
             r_application.ApplicantDetails = app
 
             Dim appnumber As New SubmittedAppIdentificationType
@@ -177,7 +177,7 @@ Public Class Populate
             Agent.AgentName = v_agent_name
             ' The applicant and agent numbers are told apart only by the outermost ancestor,
             ' ApplicantAddress or AgentAddress.
-            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||AgentAddress")
+            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||AgentAddress")
             r_application.AgentDetails = Agent
 
             ' -- Cast the fee into a SubmittedApplicationFeeType
@@ -210,7 +210,7 @@ Public Class Populate
             app.ApplicantName = v_applicant_name
             v_applicant_address = GetAddress(r_incomingXML, "pType:ExternalAddress||ContactDetails||ApplicantAddress")
             app.ApplicantAddress = v_applicant_address
-            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||ApplicantAddress", True)
+            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||ApplicantAddress", True)
             r_application.ApplicantDetails = app
 
             Dim appnumber As New SubmittedAppIdentificationType
@@ -240,7 +240,7 @@ Public Class Populate
             Agent.AgentAddress = v_agent_address
             Dim v_agent_name As String = CType(GetName(r_incomingXML, "Personname||name||agentaddress"), String)
             Agent.AgentName = v_agent_name
-            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||AgentAddress")
+            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||AgentAddress")
             r_application.AgentDetails = Agent
 
             ' -- Cast the fee into a SubmittedApplicationFeeType
@@ -272,7 +272,7 @@ Public Class Populate
             app.ApplicantName = v_applicant_name
             v_applicant_address = GetAddress(r_incomingxml, "pType:ExternalAddress||ContactDetails||ApplicantAddress")
             app.ApplicantAddress = v_applicant_address
-            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||ApplicantAddress", True)
+            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||ApplicantAddress", True)
             r_application.ApplicantDetails = app
 
             Dim appnumber As New SubmittedAppIdentificationType
@@ -300,7 +300,7 @@ Public Class Populate
             Agent.AgentAddress = v_agent_address
             Dim v_agent_name As String = CType(GetName(r_incomingxml, "Personname||name||agentaddress"), String)
             Agent.AgentName = v_agent_name
-            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||AgentAddress")
+            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||AgentAddress")
             r_application.AgentDetails = Agent
 
             ' -- Cast the fee into a SubmittedApplicationFeeType
@@ -383,7 +383,7 @@ Public Class Populate
             app.ApplicantName = v_applicant_name
             v_applicant_address = GetAddress(r_incomingxml, "pType:ExternalAddress||ContactDetails||ApplicantAddress")
             app.ApplicantAddress = v_applicant_address
-            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||ApplicantAddress")
+            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||ApplicantAddress")
             r_application.ApplicantDetails = app
 
             Dim appnumber As New SubmittedAppIdentificationType
@@ -411,7 +411,7 @@ Public Class Populate
             Agent.AgentAddress = v_agent_address
             Dim v_agent_name As String = CType(GetName(r_incomingxml, "Personname||name||agentaddress"), String)
             Agent.AgentName = v_agent_name
-            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||AgentAddress")
+            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||AgentAddress")
             r_application.AgentDetails = Agent
 
             ' -- Cast the fee into a SubmittedApplicationFeeType
@@ -454,7 +454,7 @@ Public Class Populate
             app.ApplicantName = v_applicant_name
             v_applicant_address = GetAddress(r_incomingxml, "pType:ExternalAddress||ContactDetails||ApplicantAddress")
             app.ApplicantAddress = v_applicant_address
-            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||ApplicantAddress")
+            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||ApplicantAddress")
             r_application.ApplicantDetails = app
 
             Dim appnumber As New SubmittedAppIdentificationType
@@ -495,7 +495,7 @@ Public Class Populate
             Agent.AgentAddress = v_agent_address
             Dim v_agent_name As String = CType(GetName(r_incomingxml, "Personname||name||agentaddress"), String)
             Agent.AgentName = v_agent_name
-            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||AgentAddress")
+            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||AgentAddress")
             r_application.AgentDetails = Agent
 
             ' -- Cast the fee into a SubmittedApplicationFeeType
@@ -523,7 +523,7 @@ Public Class Populate
             app.ApplicantName = v_applicant_name
             v_applicant_address = GetAddress(r_incomingXML, "pType:ExternalAddress||ContactDetails||ApplicantAddress")
             app.ApplicantAddress = v_applicant_address
-            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||ApplicantAddress")
+            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||ApplicantAddress")
             r_application.ApplicantDetails = app
 
             Dim appnumber As New SubmittedAppIdentificationType
@@ -547,7 +547,7 @@ Public Class Populate
             Dim v_sproposal_description As String = "Description : " & GetDataFromXML(r_incomingXML, "Description", "WorksDescription") & Chr(13) & Chr(10) & _
             "Reason : " & GetDataFromXML(r_incomingXML, "Reason", "WorksDescription") & Chr(13) & Chr(10) & _
             "Replacing trees : " & GetDataFromXML(r_incomingXML, "ReplacementTrees", "WorksDescription") & Chr(13) & Chr(10) & _
-            "If so, details : " & GetDataFromXML(r_incomingXML, "ReplacementTreeDetails", "worksdesription") & Chr(13) & Chr(10) & _
+            "If so, details : " & GetDataFromXML(r_incomingXML, "ReplacementTreeDetails", "WorksDescription") & Chr(13) & Chr(10) & _
             "Tree type : " & GetDataFromXML(r_incomingXML, "Type", "Woodland") & Chr(13) & Chr(10) & _
             "No on plan : " & GetDataFromXML(r_incomingXML, "NoOnPlan", "Woodland") & Chr(13) & Chr(10) & _
             "TPO Number : " & GetDataFromXML(r_incomingXML, "TPONo", "WoodlandApplication") & Chr(13) & Chr(10) & _
@@ -562,7 +562,7 @@ Public Class Populate
             Agent.AgentAddress = v_agent_address
             Dim v_agent_name As String = CType(GetName(r_incomingXML, "Personname||name||agentaddress"), String)
             Agent.AgentName = v_agent_name
-            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||AgentAddress")
+            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||AgentAddress")
             r_application.AgentDetails = Agent
 
             ' -- Cast the fee into a SubmittedApplicationFeeType
@@ -591,7 +591,7 @@ Public Class Populate
             app.ApplicantName = v_applicant_name
             v_applicant_address = GetAddress(r_incomingxml, "pType:ExternalAddress||ContactDetails||ApplicantAddress")
             app.ApplicantAddress = v_applicant_address
-            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||ApplicantAddress")
+            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||ApplicantAddress")
             r_application.ApplicantDetails = app
 
             Dim appnumber As New SubmittedAppIdentificationType
@@ -640,7 +640,7 @@ Public Class Populate
             Agent.AgentAddress = v_agent_address
             Dim v_agent_name As String = CType(GetName(r_incomingxml, "Personname||name||agentaddress"), String)
             Agent.AgentName = v_agent_name
-            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||AgentAddress")
+            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingxml, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||AgentAddress")
             r_application.AgentDetails = Agent
 
             ' -- Cast the fee into a SubmittedApplicationFeeType
@@ -681,7 +681,7 @@ Public Class Populate
             app.ApplicantName = v_applicant_name
             v_applicant_address = GetAddress(r_incomingXML, "pType:ExternalAddress||ContactDetails||ApplicantAddress")
             app.ApplicantAddress = v_applicant_address
-            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||ApplicantAddress")
+            app.ApplicantPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||ApplicantAddress")
             r_application.ApplicantDetails = app
 
             Dim appnumber As New SubmittedAppIdentificationType
@@ -719,7 +719,7 @@ Public Class Populate
             Agent.AgentAddress = v_agent_address
             Dim v_agent_name As String = CType(GetName(r_incomingXML, "Personname||name||agentaddress"), String)
             Agent.AgentName = v_agent_name
-            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType::EmailTelephoneFax||contactdetails||AgentAddress")
+            Agent.AgentPhoneNumber = GetDataFromXML(r_incomingXML, "apd:TelNationalNumber", "apd:telephone||pType:EmailTelephoneFax||contactdetails||AgentAddress")
             r_application.AgentDetails = Agent
 
             ' -- Cast the fee into a SubmittedApplicationFeeType
@@ -829,11 +829,11 @@ Public Class Populate
 
     ''' <summary>
     ''' Returns the inner text of the element at v_position, counting from zero, among all elements
-    ''' named v_Elementname anywhere in the document, whatever their parents. The callers pass a
+    ''' named v_Elementname anywhere in the document, whatever their parents. The callers leave it out,
     ''' literal 0, which picks this overload over the String parentage one. With v_save set, the
     ''' document is first saved as "&lt;ErrorFileLocation&gt;/xml/&lt;V_refno&gt;.xml".
     ''' </summary>
-    Public Shared Function GetDataFromXML(ByRef r_XMLobject As XmlDocument, ByVal v_Elementname As String, ByVal v_position As Integer, Optional ByVal v_save As Boolean = False, Optional ByVal V_refno As String = "") As String
+    Public Shared Function GetDataFromXML(ByRef r_XMLobject As XmlDocument, ByVal v_Elementname As String, Optional ByVal v_position As Integer = 0, Optional ByVal v_save As Boolean = False, Optional ByVal V_refno As String = "") As String
         Dim uprn As Boolean
         Dim element As XmlNode
         Try
