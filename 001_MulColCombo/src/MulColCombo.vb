@@ -18,7 +18,7 @@ Partial Public Class MultiColumnCombo
     Dim lnLstWidth As Double
     Dim m_Value As String     'Combo Value Sub Properties
     Dim m_DataSource As Object
-    Dim m_Text As String
+    Dim m_Text As String = ""
 
     Public Sub New()
         MyBase.New()

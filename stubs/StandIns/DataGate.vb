@@ -27,7 +27,11 @@ Namespace DataGate
         Public Sub New(ByVal xml As String)
             m_XML = xml
             Dim doc As New XmlDocument()
-            doc.LoadXml(xml)
+            Try
+                doc.LoadXml(xml)
+            Catch ex As XmlException
+                Return ' a form that is not XML has no fields
+            End Try
             For Each node As XmlNode In doc.SelectNodes("//*[not(*)]")
                 m_Names.Add(node.Name)
                 m_Values.Add(node.InnerText)
@@ -113,18 +117,12 @@ Namespace DataGate
         ''' field to the file's .result file. The result starts as DGATE_ERROR.</summary>
         Public Function Deliver(ByVal file As String) As DGateResult
             Dim result As DGateResult = DGateResult.DGATE_ERROR
-            Dim lines As New List(Of String)
-            Try
-                Dim form As New DGXML(System.IO.File.ReadAllText(file))
-                RaiseEvent DataRead(form, DGateRequest.Read, result)
-                lines.Add("Result=" & result.ToString())
-                For i As Integer = 0 To form.Names.Count - 1
-                    lines.Add(form.Names(i) & "=" & form.Values(i))
-                Next
-            Catch ex As XmlException
-                lines.Add("Result=" & result.ToString())
-                lines.Add("Error=" & ex.Message)
-            End Try
+            Dim form As New DGXML(System.IO.File.ReadAllText(file))
+            RaiseEvent DataRead(form, DGateRequest.Read, result)
+            Dim lines As New List(Of String) From {"Result=" & result.ToString()}
+            For i As Integer = 0 To form.Names.Count - 1
+                lines.Add(form.Names(i) & "=" & form.Values(i))
+            Next
             System.IO.File.WriteAllLines(file & ".result", lines.ToArray())
             Return result
         End Function
