@@ -101,6 +101,12 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub TechnicalKeyLookupRaisesTheServiceFault()
+        Assert.NotNull(Connector)
+        Assert.ThrowsAny(Of System.Web.Services.Protocols.SoapException)(Function() New PlanningConnectorSoapBinding().GetDcApplicationByTechnicalKey("1"))
+    End Sub
+
+    <Fact>
     Public Sub CnCodesFillsTheGridWithThePickedList()
         Using form As MainForm = NewMainForm()
             Dim rows As New List(Of String)

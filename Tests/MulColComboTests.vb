@@ -49,4 +49,27 @@ Public Class MulColComboTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ColumnClickOrdersNumbersCloserThanAHalf()
+        Dim c As MultiColumnCombo = Combo("Mid,3.4", "High,3.6", "Low,3.2")
+        Using host As New Form()
+            host.Controls.Add(c)
+            host.Show()
+            Raise(c.Controls.OfType(Of ComboBox)().First(), "OnClick", EventArgs.Empty)
+            Raise(List(c), "OnColumnClick", New ColumnClickEventArgs(1))
+            Assert.Equal("3.2,3.4,3.6", Column(c, 1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DataSourceAloneFillsOnlyItsRows()
+        Dim table As New DataTable()
+        table.Columns.Add("Name")
+        table.Columns.Add("Code")
+        table.Rows.Add("Gamma", "G")
+        Dim c As New MultiColumnCombo() With {.ColumnTitle = "Name,Code", .ColumnSize = "100,50", .DataSource = table}
+        c.LoadData()
+        Assert.Equal("Gamma", Column(c, 0))
+    End Sub
+
 End Class

@@ -5,9 +5,9 @@ Partial Public Class MultiColumnCombo
 
     Private m_RowsToDisplay As Integer
     ''' <summary>
-    ''' Six slots, indexes 0 to 5.
+    ''' Empty until ItemsToDisplay is set.
     ''' </summary>
-    Private m_ItemsToDisplay(5) As String
+    Private m_ItemsToDisplay() As String = {}
     Private m_ColumnTitle As String      'Set Column Title for the List View
     Private m_ColumnSize As String       'Set Column Size
     Private m_DataFieldList As String    'Field that indicates the Data part
@@ -221,9 +221,9 @@ Partial Public Class MultiColumnCombo
     Private Sub LstCombo_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles LstCombo.ColumnClick
 
         Dim mbSort As Boolean = False
-        ' Static keeps the last sorted column between clicks. It starts at 0, so the first
-        ' click on column 0 already sorts descending.
-        Static miSortCol As Integer
+        ' Static keeps the last sorted column between clicks. It starts at -1, so the first
+        ' click on any column sorts ascending.
+        Static miSortCol As Integer = -1
         Dim lstItemSorter As New LstSort
         Try
             lstItemSorter.column = e.Column
@@ -378,12 +378,10 @@ Public Class LstSort
         'Numeric Column?
         If mNumeric Then
             If m_bAltSort Then
-                ' CInt rounds the difference, so values closer than 0.5 compare equal; for
-                ' example 3.2 and 3.6 give CInt(-0.4) = 0. Text that is not numeric throws
-                ' here.
-                Return CInt(CDbl(lstItemY.SubItems(mColumn).Text) - CDbl(lstItemX.SubItems(mColumn).Text))
+                ' Text that is not numeric throws here.
+                Return CDbl(lstItemY.SubItems(mColumn).Text).CompareTo(CDbl(lstItemX.SubItems(mColumn).Text))
             Else
-                Return CInt(CDbl(lstItemX.SubItems(mColumn).Text) - CDbl(lstItemY.SubItems(mColumn).Text))
+                Return CDbl(lstItemX.SubItems(mColumn).Text).CompareTo(CDbl(lstItemY.SubItems(mColumn).Text))
             End If
         Else
             If m_bAltSort Then

@@ -42,7 +42,6 @@ Public Class MainForm
     Public Shared Function GetLogonCredentials() As UniformLoginCredentialsType
 
         Try
-            Resolution.Error.ResolutionError.detailedError("test", "test")
             'Collect credentials for login.
             Dim logonCred As New UniformLoginCredentialsType
             'Set credentials
@@ -194,8 +193,7 @@ Public Class MainForm
                 ' top.
                 iRow = .Rows.Insert(1)
 
-                ' "h" is a 12-hour hour with no AM/PM marker, so 14:05:09 is logged as "2:05:09".
-                iRow.Item(1) = (Format(Now(), "dd/MM/yy") & " " & Format(Now(), "h:mm:ss"))
+                iRow.Item(1) = (Format(Now(), "dd/MM/yy") & " " & Format(Now(), "HH:mm:ss"))
                 iRow.Item(2) = msg
                 .AutoSizeCols(2)
                 ' After auto-sizing, the Action column is held to at least 700 wide, so short

@@ -99,7 +99,7 @@ Public Class PlanningConnectorSoapBinding
         Catch ex As Exception
             _err = ex
         End Try
-        Return Nothing
+        Throw _err
     End Function
     
     '''<remarks/>
