@@ -16,15 +16,19 @@ Public Class MulColComboTests
         Return String.Join(",", List(c).Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(col).Text))
     End Function
 
-    <Fact>
-    Public Sub LoadAddFillAndDoubleClickSetTextAndValue()
+    Private Shared Function Gamma() As DataTable
         Dim table As New DataTable()
         table.Columns.Add("Name")
         table.Columns.Add("Code")
         table.Rows.Add("Gamma", "G")
+        Return table
+    End Function
+
+    <Fact>
+    Public Sub LoadAddFillAndDoubleClickSetTextAndValue()
         Dim c As MultiColumnCombo = Combo("Alpha,A")
         c.AddItem("Beta,B")
-        c.DataSource = table
+        c.DataSource = Gamma()
         c.LoadData()
         Assert.Equal("Alpha,Beta,Alpha,Gamma", Column(c, 0))
         List(c).Items(3).Selected = True
@@ -35,39 +39,23 @@ Public Class MulColComboTests
 
     <Fact>
     Public Sub ColumnClickSortsNumbersAsNumbersAndToggles()
-        Dim c As MultiColumnCombo = Combo("Ten,10", "Nine,9", "Hundred,100")
+        Dim c As MultiColumnCombo = Combo("Ten,10", "Nine,9.4", "Hundred,100", "Nearly,9.2")
         Using host As New Form()
             host.Controls.Add(c)
             host.Show()
             Raise(c.Controls.OfType(Of ComboBox)().First(), "OnClick", EventArgs.Empty)
             Raise(List(c), "OnColumnClick", New ColumnClickEventArgs(1))
-            Assert.Equal("9,10,100", Column(c, 1))
+            Assert.Equal("9.2,9.4,10,100", Column(c, 1))
             Raise(List(c), "OnColumnClick", New ColumnClickEventArgs(1))
-            Assert.Equal("100,10,9", Column(c, 1))
+            Assert.Equal("100,10,9.4,9.2", Column(c, 1))
             Raise(List(c), "OnColumnClick", New ColumnClickEventArgs(0))
-            Assert.Equal("Hundred,Nine,Ten", Column(c, 0))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ColumnClickOrdersNumbersCloserThanAHalf()
-        Dim c As MultiColumnCombo = Combo("Mid,3.4", "High,3.6", "Low,3.2")
-        Using host As New Form()
-            host.Controls.Add(c)
-            host.Show()
-            Raise(c.Controls.OfType(Of ComboBox)().First(), "OnClick", EventArgs.Empty)
-            Raise(List(c), "OnColumnClick", New ColumnClickEventArgs(1))
-            Assert.Equal("3.2,3.4,3.6", Column(c, 1))
+            Assert.Equal("Hundred,Nearly,Nine,Ten", Column(c, 0))
         End Using
     End Sub
 
     <Fact>
     Public Sub DataSourceAloneFillsOnlyItsRows()
-        Dim table As New DataTable()
-        table.Columns.Add("Name")
-        table.Columns.Add("Code")
-        table.Rows.Add("Gamma", "G")
-        Dim c As New MultiColumnCombo() With {.ColumnTitle = "Name,Code", .ColumnSize = "100,50", .DataSource = table}
+        Dim c As New MultiColumnCombo() With {.ColumnTitle = "Name,Code", .ColumnSize = "100,50", .DataSource = Gamma()}
         c.LoadData()
         Assert.Equal("Gamma", Column(c, 0))
     End Sub
