@@ -1,10 +1,7 @@
 Imports System.Configuration
-Imports System.xml
-Imports System.Web.HttpContext
-Imports TorviVel.Main
+Imports System.Xml
 Imports Resolution.Error
 Imports DataGate
-Imports System.Convert
 
 Public Class Populate
 
@@ -15,7 +12,7 @@ Public Class Populate
     ''' Succeeded or Failed otherwise. Fatal is returned only for an exception raised in this
     ''' function itself.
     ''' </summary>
-    Public Shared Function PopulateNodes(ByVal Description As String, ByRef r_application As SubmittedDcApplicationType, ByRef r_incomingXML As XmlDocument, ByRef r_form As MainForm) As DgateResult
+    Public Shared Function PopulateNodes(ByVal Description As String, ByRef r_application As SubmittedDcApplicationType, ByRef r_incomingXML As XmlDocument, ByRef r_form As MainForm) As DGateResult
         Dim code As String
         'try
         Try
@@ -34,7 +31,7 @@ Public Class Populate
                     If code <> "" Then
                         Return WoodlandApplication(r_application, code, r_incomingXML)
                     Else
-                        Return DgateResult.Rejected
+                        Return DGateResult.Rejected
                     End If
 
                 Case UCase(ConfigurationSettings.AppSettings("GALRENO.AppNames.LDC192APPLICATION"))
@@ -42,7 +39,7 @@ Public Class Populate
                     If code <> "" Then
                         Return Ldc192Application(r_application, code, r_incomingXML)
                     Else
-                        Return DgateResult.Rejected
+                        Return DGateResult.Rejected
                     End If
 
                 Case UCase(ConfigurationSettings.AppSettings("GALRENO.AppNames.LDC191APPLICATION"))
@@ -50,7 +47,7 @@ Public Class Populate
                     If code <> "" Then
                         Return Ldc191Application(r_application, code, r_incomingXML)
                     Else
-                        Return DgateResult.Rejected
+                        Return DGateResult.Rejected
                     End If
 
                 Case UCase(ConfigurationSettings.AppSettings("GALRENO.AppNames.BREACHCOMPLAINT"))
@@ -58,7 +55,7 @@ Public Class Populate
                     If code <> "" Then
                         Return BreachComplaint(r_application, code, r_incomingXML)
                     Else
-                        Return DgateResult.Rejected
+                        Return DGateResult.Rejected
                     End If
 
                 Case UCase(ConfigurationSettings.AppSettings("GALRENO.AppNames.ADVERTISEMENTCONSENT"))
@@ -66,7 +63,7 @@ Public Class Populate
                     If code <> "" Then
                         Return AdvertisementConsent(r_application, code, r_incomingXML)
                     Else
-                        Return DgateResult.Rejected
+                        Return DGateResult.Rejected
                     End If
 
                 Case UCase(ConfigurationSettings.AppSettings("GALRENO.AppNames.LISTEDBUILDING"))
@@ -74,32 +71,32 @@ Public Class Populate
                     If code <> "" Then
                         Return ListedBuilding(r_application, code, r_incomingXML)
                     Else
-                        Return DgateResult.Rejected
+                        Return DGateResult.Rejected
                     End If
                 Case UCase(ConfigurationSettings.AppSettings("GALRENO.AppNames.HOUSEHOLDER"))
                     code = ConfigurationSettings.AppSettings("GALRENO.CodeValue.householder")
                     If code <> "" Then
                         Return Householder(r_application, code, r_incomingXML)
                     Else
-                        Return DgateResult.Rejected
+                        Return DGateResult.Rejected
                     End If
                 Case UCase(ConfigurationSettings.AppSettings("GALRENO.AppNames.PLANNINGAPPLICATION"))
                     code = ConfigurationSettings.AppSettings("GALRENO.CodeValue.planningApplication")
                     If code <> "" Then
                         Return PlanningApplication(r_application, code, r_incomingXML)
                     Else
-                        Return DgateResult.Rejected
+                        Return DGateResult.Rejected
                     End If
                 Case Else
                     code = "Unknown"
                     WriteErrorOnly("Unable to decide what type of incoming application this is", "Populating nodes")
-                    Return DgateResult.Rejected
+                    Return DGateResult.Rejected
             End Select
         Catch ex As Exception
             ' Errors here go to the form's status list, not through WriteErrorOnly as the
             ' builders' errors do.
             r_form.addStatusRow("Error in PopulateNodes function : " & ex.Message)
-            Return DgateResult.Fatal
+            Return DGateResult.Fatal
         End Try
     End Function
 
@@ -111,11 +108,9 @@ Public Class Populate
     ''' </summary>
     Private Shared Function GetFee(ByVal v_sfee As String) As Decimal
         'Returns a fee from a string.
-        Dim lfee As Decimal
         'convert to decimal
         Try
-            lfee = Convert.ToDecimal(v_sfee)
-            Return lfee
+            Return Convert.ToDecimal(v_sfee)
         Catch ex As Exception
             Return 0
         End Try
@@ -193,7 +188,7 @@ Public Class Populate
             Return DGateResult.Succeeded
         Catch ex As Exception
             WriteErrorOnly(ex.Message, "Creating BreachComplaint Record")
-            Return DgateResult.Failed
+            Return DGateResult.Failed
         End Try
     End Function
 
@@ -201,7 +196,7 @@ Public Class Populate
     ''' Same steps as BreachComplaint, except the site address comes from sitelocation. Earlier
     ''' sections stay set if a later one fails.
     ''' </summary>
-    Private Shared Function Householder(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingXML As XmlDocument) As dGateResult
+    Private Shared Function Householder(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingXML As XmlDocument) As DGateResult
         Dim v_applicant_address As String
         Dim v_revenues_help As String
         Try
@@ -251,10 +246,10 @@ Public Class Populate
             appFee.FeeAmount = GetFee(v_revenues_help)
             r_application.ApplicationFee = appFee
 
-            Return DgateResult.Succeeded
+            Return DGateResult.Succeeded
         Catch ex As Exception
             WriteErrorOnly(ex.Message, "Creating Householder Record")
-            Return DgateResult.Failed
+            Return DGateResult.Failed
         End Try
     End Function
 
@@ -263,7 +258,7 @@ Public Class Populate
     ''' numeric section has its own Try, so a bad number drops only that section and the application
     ''' still returns Succeeded.
     ''' </summary>
-    Private Shared Function PlanningApplication(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingxml As XmlDocument) As dGateResult
+    Private Shared Function PlanningApplication(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingxml As XmlDocument) As DGateResult
         Dim v_applicant_address As String
         Dim v_revenues_help As String
         Try
@@ -363,7 +358,7 @@ Public Class Populate
                 WriteErrorOnly(empl.Message & empl.StackTrace, "Populating employmentdetails data")
             End Try
 
-            Return DgateResult.Succeeded
+            Return DGateResult.Succeeded
         Catch ex As Exception
             WriteErrorOnly(ex.Message & ex.StackTrace, "Creating Planning Application Record")
             Return DGateResult.Failed
@@ -374,7 +369,7 @@ Public Class Populate
     ''' Common sections plus residential details. Earlier sections stay set on r_application if a
     ''' later one fails.
     ''' </summary>
-    Private Shared Function ListedBuilding(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingxml As XmlDocument) As dgateResult
+    Private Shared Function ListedBuilding(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingxml As XmlDocument) As DGateResult
         Dim v_applicant_address As String
         Dim v_revenues_help As String
         Try
@@ -434,10 +429,10 @@ Public Class Populate
                 WriteErrorOnly(dwellex.Message & dwellex.StackTrace, "Populating residential details data")
             End Try
 
-            Return DgateResult.Succeeded
+            Return DGateResult.Succeeded
         Catch ex As Exception
             WriteErrorOnly(ex.Message, "Creating ListedBuilding Record")
-            Return DgateResult.Failed
+            Return DGateResult.Failed
         End Try
     End Function
 
@@ -445,7 +440,7 @@ Public Class Populate
     ''' <summary>
     ''' Common sections only. The sign-specific answers are kept solely inside the proposal text.
     ''' </summary>
-    Private Shared Function AdvertisementConsent(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingxml As XmlDocument) As dgateResult
+    Private Shared Function AdvertisementConsent(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingxml As XmlDocument) As DGateResult
         Dim v_applicant_address As String
         Dim v_revenues_help As String
         Try
@@ -504,10 +499,10 @@ Public Class Populate
             appFee.FeeAmount = GetFee(v_revenues_help)
             r_application.ApplicationFee = appFee
 
-            Return DgateResult.Succeeded
+            Return DGateResult.Succeeded
         Catch ex As Exception
             WriteErrorOnly(ex.Message, "Creating Advertisement Consent Record")
-            Return DgateResult.Failed
+            Return DGateResult.Failed
         End Try
     End Function
 
@@ -571,10 +566,10 @@ Public Class Populate
             appFee.FeeAmount = GetFee(v_revenues_help)
             r_application.ApplicationFee = appFee
 
-            Return DgateResult.Succeeded
+            Return DGateResult.Succeeded
         Catch ex As Exception
             WriteErrorOnly(ex.Message, "Creating Woodland Application Record")
-            Return DgateResult.Failed
+            Return DGateResult.Failed
         End Try
     End Function
 
@@ -582,7 +577,7 @@ Public Class Populate
     ''' Common sections plus residential details. The existing-development answers are kept solely
     ''' inside the proposal text.
     ''' </summary>
-    Private Shared Function Ldc191Application(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingxml As XmlDocument) As dgateResult
+    Private Shared Function Ldc191Application(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingxml As XmlDocument) As DGateResult
         Dim v_applicant_address As String
         Dim v_revenues_help As String
         Try
@@ -661,10 +656,10 @@ Public Class Populate
                 WriteErrorOnly(dwellex.Message & dwellex.StackTrace, "Populating residential details data")
             End Try
 
-            Return DgateResult.Succeeded
+            Return DGateResult.Succeeded
         Catch ex As Exception
             WriteErrorOnly(ex.Message, "Creating LDC 191 Application Record")
-            Return DgateResult.Failed
+            Return DGateResult.Failed
         End Try
     End Function
 
@@ -672,7 +667,7 @@ Public Class Populate
     ''' Common sections only, and no residential details. The proposal answers are kept solely
     ''' inside the proposal text.
     ''' </summary>
-    Private Shared Function Ldc192Application(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingXML As XmlDocument) As dgateResult
+    Private Shared Function Ldc192Application(ByRef r_application As SubmittedDcApplicationType, ByVal v_apptype As String, ByRef r_incomingXML As XmlDocument) As DGateResult
         Dim v_applicant_address As String
         Dim v_revenues_help As String
         Try
@@ -727,10 +722,10 @@ Public Class Populate
             v_revenues_help = GetDataFromXML(r_incomingXML, "FeeDue", 0)
             appFee.FeeAmount = GetFee(v_revenues_help)
             r_application.ApplicationFee = appFee
-            Return DgateResult.Succeeded
+            Return DGateResult.Succeeded
         Catch ex As Exception
             WriteErrorOnly(ex.Message, "Creating LDC192 Application Record")
-            Return DgateResult.Failed
+            Return DGateResult.Failed
         End Try
     End Function
 
@@ -834,7 +829,7 @@ Public Class Populate
     ''' document is first saved as "&lt;ErrorFileLocation&gt;/xml/&lt;V_refno&gt;.xml".
     ''' </summary>
     Public Shared Function GetDataFromXML(ByRef r_XMLobject As XmlDocument, ByVal v_Elementname As String, Optional ByVal v_position As Integer = 0, Optional ByVal v_save As Boolean = False, Optional ByVal V_refno As String = "") As String
-        Dim uprn As Boolean
+        Dim found As Boolean
         Dim element As XmlNode
         Try
             If v_save = True Then
@@ -843,19 +838,19 @@ Public Class Populate
                 Catch
                 End Try
             End If
-            Dim li_uprnlist As XmlNodeList = r_XMLobject.GetElementsByTagName(v_Elementname)
-            If li_uprnlist.Count = 0 Then
-                uprn = False
+            Dim li_elementlist As XmlNodeList = r_XMLobject.GetElementsByTagName(v_Elementname)
+            If li_elementlist.Count = 0 Then
+                found = False
             Else
-                uprn = True
+                found = True
             End If
             Try
-                element = li_uprnlist.Item(v_position)
-                uprn = True
+                element = li_elementlist.Item(v_position)
+                found = True
             Catch ex As Exception
-                uprn = False
+                found = False
             End Try
-            If uprn = True Then
+            If found = True Then
                 ' If there is no element at that position, Item gives Nothing and reading
                 ' InnerText raises. The outer handler then logs through detailedError and the
                 ' caller gets Nothing.
@@ -864,7 +859,7 @@ Public Class Populate
                 Return ""
             End If
         Catch ex As Exception
-            detailedError(ex.Message, "Getting data from " & v_Elementname & " element at position " & CType(v_position, String))
+            detailedError(ex.Message, "Getting data from " & v_Elementname & " element at position " & v_position)
         End Try
     End Function
 
@@ -879,9 +874,9 @@ Public Class Populate
     ''' element matches.
     ''' </summary>
     Public Shared Function GetDataFromXML(ByRef r_XMLobject As XmlDocument, ByVal v_Elementname As String, ByVal v_parentage As String, Optional ByVal v_save As Boolean = False) As String
-        Dim uprn As Boolean
+        Dim found As Boolean
         Dim element As XmlNode = Nothing
-        Dim li_uprnlist As XmlNodeList
+        Dim li_elementlist As XmlNodeList
         Dim s_searchfor As String
         Dim objParentStringArray
         Dim i_elementcounter As Integer
@@ -901,17 +896,17 @@ Public Class Populate
 
                 End Try
             End If
-            li_uprnlist = r_XMLobject.GetElementsByTagName(v_Elementname)
-            If li_uprnlist.Count = 0 Then
-                uprn = False
+            li_elementlist = r_XMLobject.GetElementsByTagName(v_Elementname)
+            If li_elementlist.Count = 0 Then
+                found = False
             Else
-                uprn = True
+                found = True
             End If
-            For i_elementcounter = 0 To li_uprnlist.Count - 1
-                element = li_uprnlist.Item(i_elementcounter)
+            For i_elementcounter = 0 To li_elementlist.Count - 1
+                element = li_elementlist.Item(i_elementcounter)
                 ' Each candidate starts as a match and is ruled out by any listed ancestor that
                 ' differs.
-                uprn = True
+                found = True
                 objCurrent_node = element.ParentNode
                 For i_parentagecounter = 0 To objParentStringArray.length - 1
                     If objParentStringArray(i_parentagecounter) <> "" Then
@@ -921,21 +916,21 @@ Public Class Populate
                         If s_searchfor = UCase(objParentStringArray(i_parentagecounter)) Then
                             objCurrent_node = objCurrent_node.ParentNode
                         Else
-                            uprn = False
+                            found = False
                         End If
 
                     End If
                 Next
                 ' Stopping at the first full match means later elements with the same name and
                 ' ancestry are never read.
-                If uprn = True Then ' dropped out bit more work the an exit
+                If found = True Then ' dropped out bit more work the an exit
                     Exit For
                 End If
             Next
 
             ' The flag is False when the list was empty or the last candidate failed, and the
             ' result is then "".
-            If uprn = True Then
+            If found = True Then
                 Return element.InnerText.ToString
             Else
                 Return ""
@@ -944,8 +939,7 @@ Public Class Populate
         Catch ex As Exception
             ' After logging, the function ends without a Return, so the caller gets Nothing.
             ' Joining Nothing with & in VB gives "", so the text builders carry on.
-            Dim anerror As String = ex.Message
-            detailedError(anerror, "Getting data from " & v_Elementname & " element with " & v_parentage & " parentage ")
+            detailedError(ex.Message, "Getting data from " & v_Elementname & " element with " & v_parentage & " parentage ")
         End Try
 
 
