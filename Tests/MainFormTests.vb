@@ -76,7 +76,7 @@ Public Class MainFormTests
             Deliver(form, "Householder")
             Dim shown As DisplayApplication = Nothing
             Dim texts As String = Nothing
-            OnDialog(AddressOf form.Button2.PerformClick, Sub(dialog)
+            OnDialog(AddressOf form.BtnShowLastItem.PerformClick, Sub(dialog)
                                                               Dim d As DisplayApplication = CType(dialog, DisplayApplication)
                                                               texts = d.lblApplicant.Text & "|" & d.lblAgent.Text & "|" & d.lblProposal.Text & "|" & d.lblsite.Text & "|" & d.lbluniform.Text
                                                           End Sub)
@@ -94,7 +94,7 @@ Public Class MainFormTests
     <Fact>
     Public Sub ShowLastItemWithNothingCreatedReportsNoInformation()
         Using form As MainForm = NewMainForm()
-            form.Button2.PerformClick()
+            form.BtnShowLastItem.PerformClick()
             Assert.Equal("No information retrieved", form.flxStatus.Rows(1).Item(2))
             Assert.NotEqual("", form.lblErrorMsg.Text)
         End Using
@@ -110,12 +110,12 @@ Public Class MainFormTests
     Public Sub CnCodesFillsTheGridWithThePickedList()
         Using form As MainForm = NewMainForm()
             Dim rows As New List(Of String)
-            OnDialog(AddressOf form.Button3.PerformClick, Sub(dialog)
+            OnDialog(AddressOf form.BtnGetCnCodes.PerformClick, Sub(dialog)
                                                               Dim codes As FrmDisplayData = CType(dialog, FrmDisplayData)
                                                               Dim list As ListView = codes.MultiColumnCombo1.Controls.OfType(Of ListView)().First()
                                                               list.Items(3).Selected = True
                                                               Raise(list, "OnDoubleClick", EventArgs.Empty)
-                                                              codes.Button1.PerformClick()
+                                                              codes.BtnLoadCodes.PerformClick()
                                                               For Each r As Row In codes.DataDisplay.Rows
                                                                   rows.Add(r.Item(1) & "," & r.Item(2))
                                                               Next

@@ -10,7 +10,7 @@ Partial Class FrmDisplayData
         Me.DataDisplay = New C1.Win.C1FlexGrid.C1FlexGrid
         Me.lblTitle = New System.Windows.Forms.Label
         Me.MultiColumnCombo1 = New MulColCombo.MultiColumnCombo
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.BtnLoadCodes = New System.Windows.Forms.Button
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
         CType(Me.DataDisplay, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -69,14 +69,14 @@ Partial Class FrmDisplayData
         Me.MultiColumnCombo1.TabIndex = 3
         Me.MultiColumnCombo1.Value = Nothing
         '
-        'Button1
+        'BtnLoadCodes
         '
-        Me.Button1.BackColor = System.Drawing.Color.SkyBlue
-        Me.Button1.Location = New System.Drawing.Point(160, 8)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(32, 24)
-        Me.Button1.TabIndex = 4
-        Me.Button1.Text = "Go"
+        Me.BtnLoadCodes.BackColor = System.Drawing.Color.SkyBlue
+        Me.BtnLoadCodes.Location = New System.Drawing.Point(160, 8)
+        Me.BtnLoadCodes.Name = "BtnLoadCodes"
+        Me.BtnLoadCodes.Size = New System.Drawing.Size(32, 24)
+        Me.BtnLoadCodes.TabIndex = 4
+        Me.BtnLoadCodes.Text = "Go"
         '
         'PictureBox1
         '
@@ -94,7 +94,7 @@ Partial Class FrmDisplayData
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(712, 406)
         Me.Controls.Add(Me.PictureBox1)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.BtnLoadCodes)
         Me.Controls.Add(Me.MultiColumnCombo1)
         Me.Controls.Add(Me.lblTitle)
         Me.Controls.Add(Me.DataDisplay)
@@ -127,7 +127,7 @@ Partial Class FrmDisplayData
     Friend WithEvents lblTitle As System.Windows.Forms.Label
     Friend WithEvents DataDisplay As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents MultiColumnCombo1 As MulColCombo.MultiColumnCombo
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents BtnLoadCodes As System.Windows.Forms.Button
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
 
 End Class

@@ -26,7 +26,7 @@ Public Class FrmDisplayData
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLoadCodes.Click
         'PopuLate the data grid
         Try
             Dim oCredentials As New UniformLoginCredentialsType

@@ -14,9 +14,9 @@ Partial Class MainForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents BtnGetCnCodes As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents BtnShowLastItem As System.Windows.Forms.Button
     Friend WithEvents BtnSave As System.Windows.Forms.Button
     Friend WithEvents lblErrorMsg As System.Windows.Forms.Label
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
@@ -35,8 +35,8 @@ Partial Class MainForm
         Me.lblErrorMsg = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.BtnSave = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button3 = New System.Windows.Forms.Button()
+        Me.BtnShowLastItem = New System.Windows.Forms.Button()
+        Me.BtnGetCnCodes = New System.Windows.Forms.Button()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         CType(Me.flxStatus, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -103,23 +103,23 @@ Partial Class MainForm
         Me.BtnSave.TabIndex = 5
         Me.BtnSave.Text = "Save Log Records To File"
         '
-        'Button2
+        'BtnShowLastItem
         '
-        Me.Button2.BackColor = System.Drawing.Color.SkyBlue
-        Me.Button2.Location = New System.Drawing.Point(688, 528)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(168, 32)
-        Me.Button2.TabIndex = 7
-        Me.Button2.Text = "Show Last Item Created"
+        Me.BtnShowLastItem.BackColor = System.Drawing.Color.SkyBlue
+        Me.BtnShowLastItem.Location = New System.Drawing.Point(688, 528)
+        Me.BtnShowLastItem.Name = "BtnShowLastItem"
+        Me.BtnShowLastItem.Size = New System.Drawing.Size(168, 32)
+        Me.BtnShowLastItem.TabIndex = 7
+        Me.BtnShowLastItem.Text = "Show Last Item Created"
         '
-        'Button3
+        'BtnGetCnCodes
         '
-        Me.Button3.BackColor = System.Drawing.Color.SkyBlue
-        Me.Button3.Location = New System.Drawing.Point(688, 480)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(168, 32)
-        Me.Button3.TabIndex = 8
-        Me.Button3.Text = "Get CN Codes"
+        Me.BtnGetCnCodes.BackColor = System.Drawing.Color.SkyBlue
+        Me.BtnGetCnCodes.Location = New System.Drawing.Point(688, 480)
+        Me.BtnGetCnCodes.Name = "BtnGetCnCodes"
+        Me.BtnGetCnCodes.Size = New System.Drawing.Size(168, 32)
+        Me.BtnGetCnCodes.TabIndex = 8
+        Me.BtnGetCnCodes.Text = "Get CN Codes"
         '
         'PictureBox1
         '
@@ -137,8 +137,8 @@ Partial Class MainForm
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(888, 622)
         Me.Controls.Add(Me.PictureBox1)
-        Me.Controls.Add(Me.Button3)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.BtnGetCnCodes)
+        Me.Controls.Add(Me.BtnShowLastItem)
         Me.Controls.Add(Me.BtnSave)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.lblErrorMsg)

@@ -219,8 +219,7 @@ Public Class MainForm
 
     Public Property Dgate() As DataGate.DGate
         Get
-            Dim dg As DataGate.DGate = Me.edatagate
-            Return dg
+            Return Me.edatagate
         End Get
         Set(ByVal Value As DataGate.DGate)
         End Set
@@ -278,7 +277,7 @@ Public Class MainForm
     End Sub
 
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnShowLastItem.Click
         Dim myDetail As DisplayApplication
         Dim returnapplication As DcApplicationType
 
@@ -312,7 +311,7 @@ Public Class MainForm
     End Sub
 
 
-    Public Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Public Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGetCnCodes.Click
         'Populate lookups - probably not needed, use only validation lookups populated by CommonLookupsTypes.
         'this takes a while to populate, so maybe only do it once.
         Dim form As FrmDisplayData
