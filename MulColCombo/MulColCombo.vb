@@ -167,14 +167,13 @@ Partial Public Class MultiColumnCombo
         Dim lsColumnHeader() As String
         Dim lsColumnSize() As String
         Dim lsItems As String
-        Dim lsLine As String
+        Dim lsSize As String
         Dim ltlvi As ListViewItem
         Dim litems() As String
 
         lsColumnHeader = Split(m_ColumnTitle, ",")
         lsColumnSize = Split(m_ColumnSize, ",")
         lnLstWidth = 0
-        J = 0
 
         I = UBound(lsColumnHeader)
         LstCombo.View = View.Details
@@ -183,7 +182,7 @@ Partial Public Class MultiColumnCombo
         ' is not a number. For example, "60,150" gives a total list width of 210.
         For J = 0 To I
             lsItems = lsColumnHeader(J)
-            lsLine = lsColumnSize(J)
+            lsSize = lsColumnSize(J)
 
             ' Titles must match exactly. Without a match the index keeps its earlier value,
             ' which is 0 (the first column) by default.
@@ -195,11 +194,10 @@ Partial Public Class MultiColumnCombo
                 lnFieldToDisplay = J
             End If
 
-            lnLstWidth = lnLstWidth + Val(lsLine)
-            LstCombo.Columns.Add(lsItems, CInt(lsLine), HorizontalAlignment.Left)
+            lnLstWidth = lnLstWidth + Val(lsSize)
+            LstCombo.Columns.Add(lsItems, CInt(lsSize), HorizontalAlignment.Left)
         Next J
 
-        J = 0
         ' Each entry becomes one row, split on commas into its columns.
         For J = 0 To UBound(m_ItemsToDisplay)
             lsItems = m_ItemsToDisplay(J)
